@@ -407,28 +407,28 @@ Partial Public Class Form1
     End Sub
 #End Region
 #Region "Автозвук"
-    Private Sub CheckBox_Автогроза_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub CheckBox_Автогроза_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CheckBox_Автогроза.CheckedChanged
         If Форма_загрузилась Then
             FileOpen(1, файл_настроек, OpenMode.Random, , , 154)
             FilePut(1, CheckBox_Автогроза.Checked, 5)
             FileClose(1)
         End If
     End Sub
-    Private Sub CheckBox_Автошумы_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub CheckBox_Автошумы_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CheckBox_Автошумы.CheckedChanged
         If Форма_загрузилась Then
             FileOpen(1, файл_настроек, OpenMode.Random, , , 154)
             FilePut(1, CheckBox_Автошумы.Checked, 6)
             FileClose(1)
         End If
     End Sub
-    Private Sub CheckBox_Пение_птиц_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub CheckBox_Пение_птиц_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CheckBox_Пение_птиц.CheckedChanged
         If Форма_загрузилась Then
             FileOpen(1, файл_настроек, OpenMode.Random, , , 154)
             FilePut(1, CheckBox_Пение_птиц.Checked, 14)
             FileClose(1)
         End If
     End Sub
-    Private Sub CheckBox_Шумы_в_салоне_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub CheckBox_Шумы_в_салоне_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CheckBox_Шумы_в_салоне.CheckedChanged
         If Форма_загрузилась Then
             FileOpen(1, файл_настроек, OpenMode.Random, , , 154)
             FilePut(1, CheckBox_Шумы_в_салоне.Checked, 15)

@@ -9,7 +9,7 @@ Partial Public Class Form1
 #Region "Изменение настроек"
 
 
-    Private Sub CheckBox_Шумы_в_салоне_слышны_только_в_кабине_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CheckBox_Шумы_в_салоне_слышны_только_в_кабине_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox_Шумы_в_салоне_только_в_кабине.CheckedChanged
         ' Skipped until Форма_загрузилась is true, so checkbox states set before then are not
         ' written back.
         If Форма_загрузилась = True Then
@@ -21,19 +21,60 @@ Partial Public Class Form1
             FileClose(1)
         End If
     End Sub
-    Private Sub CheckBox_Шумы_в_аэропорту_не_слышны_в_кабине_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CheckBox_Шумы_в_аэропорту_не_слышны_в_кабине_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox_Шумы_в_аэропорту_не_слышны_в_кабине.CheckedChanged
         If Форма_загрузилась = True Then
             FileOpen(1, файл_настроек, OpenMode.Random, , , 154)
             FilePut(1, CheckBox_Шумы_в_аэропорту_не_слышны_в_кабине.Checked, 17)
             FileClose(1)
         End If
     End Sub
-    Private Sub CheckBox_Автотерминал_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CheckBox_Автотерминал_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox_Автотерминал.CheckedChanged
         If Форма_загрузилась = True Then
             FileOpen(1, файл_настроек, OpenMode.Random, , , 154)
             FilePut(1, CheckBox_Автотерминал.Checked, 7)
             FileClose(1)
         End If
+    End Sub
+    ''' <summary>
+    ''' True when that exe.xml holds a Launch.Addon entry for this program's exe.
+    ''' </summary>
+    Private Function Запись_уже_есть(ByVal exe_xml As String) As Boolean
+        If Not File.Exists(exe_xml) Then Return False
+        Return XDocument.Load(exe_xml).Root.<Launch.Addon>.Any(Function(Запись) String.Equals(Запись.<Path>.Value, Application.ExecutablePath, StringComparison.OrdinalIgnoreCase))
+    End Function
+    Private Sub CheckBox_Старт_вместе_с_симом_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox_Старт_вместе_с_симом.CheckedChanged
+        If Форма_загрузилась = True Then
+            ' Each installed simulator starts the programs listed in its exe.xml.
+            For Each Папка_симулятора As String In {FSX_user, P3D_v2_user, P3D_v3_user, P3D_v4_user}
+                If Directory.Exists(Папка_симулятора) Then Запись_в_exe_xml(Папка_симулятора & "\exe.xml", CheckBox_Старт_вместе_с_симом.Checked)
+            Next
+        End If
+    End Sub
+    Private Sub Запись_в_exe_xml(ByVal exe_xml As String, ByVal Добавить As Boolean)
+        Dim Документ As XDocument
+        If File.Exists(exe_xml) Then
+            Документ = XDocument.Load(exe_xml)
+        ElseIf Добавить Then
+            Документ = <?xml version="1.0" encoding="Windows-1252"?>
+                       <SimBase.Document Type="Launch" version="1,0">
+                           <Descr>Launch</Descr>
+                           <Filename>EXE.xml</Filename>
+                           <Disabled>False</Disabled>
+                           <Launch.ManualLoad>False</Launch.ManualLoad>
+                       </SimBase.Document>
+        Else
+            Exit Sub
+        End If
+        Документ.Root.<Launch.Addon>.Where(Function(Запись) String.Equals(Запись.<Path>.Value, Application.ExecutablePath, StringComparison.OrdinalIgnoreCase)).Remove()
+        If Добавить Then
+            Документ.Root.Add(<Launch.Addon>
+                                  <Name>FSX Audioplayer</Name>
+                                  <Disabled>False</Disabled>
+                                  <ManualLoad>False</ManualLoad>
+                                  <Path><%= Application.ExecutablePath %></Path>
+                              </Launch.Addon>)
+        End If
+        Документ.Save(exe_xml)
     End Sub
     Private Sub CheckBox_Информация_о_музыке_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox_Информация_о_музыке.CheckedChanged
         If Форма_загрузилась = True Then

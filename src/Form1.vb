@@ -46,19 +46,19 @@ Partial Public Class Form1
    Private Крен_замер As Double
    Private Дельта_Перегрузка As Double
    Private Дельта_Крен As Double
-   Private Папка_для_хранения_настроек As String
-   Private файл_настроек As String
+   Private Папка_для_хранения_настроек As String = GetFolderPath(SpecialFolder.ApplicationData) & "\FSXAudioplayer"
+   Private файл_настроек As String = Папка_для_хранения_настроек & "\Settings.dat"
    Friend WithEvents MediaPlayer_Гром As AxWMPLib.AxWindowsMediaPlayer
    Friend WithEvents MediaPlayer_Терминал As AxWMPLib.AxWindowsMediaPlayer
    Friend WithEvents MediaPlayer_Шумы_в_аэропорту As AxWMPLib.AxWindowsMediaPlayer
    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
    Friend WithEvents ToolStripStatusLabel1 As System.Windows.Forms.ToolStripStatusLabel
    Friend WithEvents ToolStripStatusLabel2 As System.Windows.Forms.ToolStripStatusLabel
-   Private История_папок_snd As String
+   Private История_папок_snd As String = Папка_для_хранения_настроек & "\History_snd.txt"
    Private Выбранная_папка As String
    Private Радио_папка As String
    Private Вокзал_папка As String
-   Private Файлы_плейлиста() As String
+   Private Файлы_плейлиста(9999) As String
    Private Число_аудиофайлов_в_папке As Integer
    Friend WithEvents MediaPlayer_Музыка As AxWMPLib.AxWindowsMediaPlayer
    Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
@@ -137,20 +137,20 @@ Partial Public Class Form1
    Private вид_снаружи As Boolean
    Friend WithEvents MediaPlayer_Радиообмен As AxWMPLib.AxWindowsMediaPlayer
    Private Все_звуки_поставлены_на_паузу As Boolean
-   Private assemblyVersion As String
-   Private webClient As WebClient
-   Private Адрес_файла_новой_версии As String
+   Private assemblyVersion As String = Assembly.GetExecutingAssembly().GetName().Version.ToString(3)
+   Private webClient As New WebClient
+   Private Адрес_файла_новой_версии As String = "http://audioplayer.example/FSXAudioplayer/version.txt"
    Private Файл_настроек_освобожден As Boolean
    Friend WithEvents Label_описание As System.Windows.Forms.Label
    Friend WithEvents Label_радиообмен As System.Windows.Forms.Label
    Private Путь_к_папке_программы As String
    Private Desktop As String
    Private Путь_к_логу As String
-   Private FSX_user As String
+   Private FSX_user As String = GetFolderPath(SpecialFolder.ApplicationData) & "\Microsoft\FSX"
    Private ProgramData As String
-   Private P3D_v2_user As String
-   Private P3D_v3_user As String
-   Private P3D_v4_user As String
+   Private P3D_v2_user As String = GetFolderPath(SpecialFolder.ApplicationData) & "\Lockheed Martin\Prepar3D v2"
+   Private P3D_v3_user As String = GetFolderPath(SpecialFolder.ApplicationData) & "\Lockheed Martin\Prepar3D v3"
+   Private P3D_v4_user As String = GetFolderPath(SpecialFolder.ApplicationData) & "\Lockheed Martin\Prepar3D v4"
 #End Region
 
    ''' <summary>
