@@ -336,7 +336,8 @@ Partial Public Class Form1
                 If MediaPlayer_Музыка.currentMedia.sourceURL = Файлы_плейлиста(I) Then номер_трека = I + 1
             Next
             TextBox_Название_песни.Text = "= " & MediaPlayer_Музыка.currentMedia.name & " ="
-            If CheckBox_Информация_о_музыке.Checked Then fsx_simconnect.Text(SIMCONNECT_TEXT_TYPE.SCROLL_GREEN, 0, Event_id.EVENT_INFO, "Сейчас играет: " & MediaPlayer_Музыка.currentMedia.name)
+            ' Without a connection there is no simulator to tell, and the position is still saved.
+            If CheckBox_Информация_о_музыке.Checked And fsx_simconnect IsNot Nothing Then fsx_simconnect.Text(SIMCONNECT_TEXT_TYPE.SCROLL_GREEN, 0, Event_id.EVENT_INFO, "Сейчас играет: " & MediaPlayer_Музыка.currentMedia.name)
             Запоминаем_позицию(ComboBox_snd.Text, номер_трека - 1, История_папок_snd)
 
         End If

@@ -22,9 +22,10 @@ Namespace AxWMPLib
         Inherits Control
         Implements ISupportInitialize
 
-        ' Events are posted through one hidden control made on the program's thread, so a handler
-        ' runs later from the message loop, as an ActiveX event does, and never inside the caller.
-        Private Shared _poster As Control
+        ' Events are posted through a hidden control made on the players' thread, so a handler runs
+        ' later from that thread's message loop, as an ActiveX event does, and never inside the caller.
+        <ThreadStatic> Private Shared _poster As Control
+        Private ReadOnly _events As Control
         Private ReadOnly _settings As New IWMPSettings
         Private ReadOnly _controls As IWMPControls
         Private _list As IWMPPlaylist = New Playlist
@@ -43,6 +44,7 @@ Namespace AxWMPLib
                 _poster.CreateControl()
                 Dim created As IntPtr = _poster.Handle
             End If
+            _events = _poster
         End Sub
 
         Public Property OcxState As AxHost.State
@@ -162,7 +164,7 @@ Namespace AxWMPLib
             _state = state
             Dim media As IWMPMedia = currentMedia
             Console.WriteLine(Name & " " & state.ToString().Substring(5) & " " & If(media Is Nothing, "", Path.GetFileName(media.sourceURL.Replace("\"c, "/"c))) & " volume " & _settings.volume)
-            _poster.BeginInvoke(New Action(Sub() Raise(state)))
+            _events.BeginInvoke(New Action(Sub() Raise(state)))
         End Sub
 
         ' As with an ActiveX event, an exception thrown by a handler does not come back to the
