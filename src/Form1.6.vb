@@ -46,6 +46,7 @@ Partial Public Class Form1
                     Case Else
                         вид_снаружи = True
                 End Select
+                Обработка_события_смена_вида_в_кабине_снаружи()
             ' Включение и выключение меню аудиоплеера
             Case 1
                 ' меню_на_экране changes only here, so successive event 1 calls alternate between
@@ -61,7 +62,7 @@ Partial Public Class Form1
                     fsx_simconnect.Text(SIMCONNECT_TEXT_TYPE.MENU, 0, Event_id.EVENT_MENU_FSXTHEMES, ChrW(0))
                     fsx_simconnect.Text(SIMCONNECT_TEXT_TYPE.MENU, 0, Event_id.EVENT_MENU_ENV_SOUNDS, ChrW(0))
                     fsx_simconnect.Text(SIMCONNECT_TEXT_TYPE.MENU, 0, Event_id.EVENT_MENU_VOLUME_MUSIC, ChrW(0))
-                    fsx_simconnect.Text(SIMCONNECT_TEXT_TYPE.MENU, 0, Event_id.EVENT_BOARDING, ChrW(0))
+                    fsx_simconnect.Text(SIMCONNECT_TEXT_TYPE.MENU, 0, Event_id.EVENT_MENU_VOLUME_SOUNDS, ChrW(0))
                 End If
             ' Выбор в меню 
             Case 2
