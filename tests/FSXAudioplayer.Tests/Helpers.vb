@@ -148,14 +148,22 @@ Friend Module Helpers
         Return DirectCast(Field(sim, "_lines"), ICollection).Count = 0 AndAlso DirectCast(Field(sim, "_queue"), ICollection).Count = 0 AndAlso CInt(Field(sim, "_waitLeft")) = 0
     End Function
 
-    ''' <summary>Runs the action while every message box the program shows is read and answered.</summary>
-    Friend Function AnswerMessages(action As Action, Optional answer As DialogResult = DialogResult.OK) As List(Of String)
+    ''' <summary>
+    ''' Runs the action while the program's dialogs are answered: each message box is read and
+    ''' answered, and a folder dialog picks the folder given.
+    ''' </summary>
+    Friend Function Answering(action As Action, Optional answer As DialogResult = DialogResult.OK, Optional folder As String = Nothing, Optional dialog As FolderBrowserDialog = Nothing) As List(Of String)
         Dim texts As New List(Of String)
         Dim timer As New System.Windows.Forms.Timer With {.Interval = 50}
         AddHandler timer.Tick, Sub()
-                                   For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
-                                       texts.Add(CStr(Field(box, "msgbox_text")))
-                                       box.DialogResult = answer
+                                   For Each shown As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                       If shown.GetType().Name = "MessageBoxForm" Then
+                                           texts.Add(CStr(Field(shown, "msgbox_text")))
+                                           shown.DialogResult = answer
+                                       ElseIf dialog IsNot Nothing AndAlso shown.Text = "Browse For Folder" Then
+                                           dialog.SelectedPath = folder
+                                           shown.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
+                                       End If
                                    Next
                                End Sub
         timer.Start()
@@ -165,4 +173,61 @@ Friend Module Helpers
         timer.Dispose()
         Return texts
     End Function
+
+    ''' <summary>"+" and the folder picked in the dialog; returns the messages shown.</summary>
+    Friend Function AddFolder(form As Form1, folder As String) As List(Of String)
+        Return Answering(Sub() Click(form.AddFolder), folder:=folder, dialog:=form.FolderBrowserDialog_snd)
+    End Function
+
+    ''' <summary>A folder in the test's own folder holding these (empty) files.</summary>
+    Friend Function MusicFolder(name As String, ParamArray files As String()) As String
+        Dim folder As String = Path.Combine(Home, name)
+        Directory.CreateDirectory(folder)
+        For Each file As String In files
+            Directory.CreateDirectory(Path.GetDirectoryName(Path.Combine(folder, file)))
+            IO.File.WriteAllText(Path.Combine(folder, file), "")
+        Next
+        Return folder
+    End Function
+
+    Friend Function TextRecord(number As Integer) As String
+        Dim value As String = Nothing
+        FileOpen(1, SettingsFile(), OpenMode.Random, , , 154)
+        FileGet(1, value, number)
+        FileClose(1)
+        Return value
+    End Function
+
+    Friend Function FlagRecord(number As Integer) As Boolean
+        Dim value As Boolean
+        FileOpen(1, SettingsFile(), OpenMode.Random, , , 154)
+        FileGet(1, value, number)
+        FileClose(1)
+        Return value
+    End Function
+
+    Friend Function NumberRecord(number As Integer) As Integer
+        Dim value As Integer
+        FileOpen(1, SettingsFile(), OpenMode.Random, , , 154)
+        FileGet(1, value, number)
+        FileClose(1)
+        Return value
+    End Function
+
+    Friend Sub WriteRecord(number As Integer, value As Object)
+        FileOpen(1, SettingsFile(), OpenMode.Random, , , 154)
+        FilePut(1, value, number)
+        FileClose(1)
+    End Sub
+
+    Friend Function Playing(player As AxWMPLib.AxWindowsMediaPlayer) As Boolean
+        Return player.playState = WMPLib.WMPPlayState.wmppsPlaying
+    End Function
+
+    ''' <summary>Closes the window as a user does.</summary>
+    Friend Sub CloseWindow(form As Form1)
+        form.Close()
+        Pump(100)
+        form.Dispose()
+    End Sub
 End Module
