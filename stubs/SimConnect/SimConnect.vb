@@ -38,7 +38,7 @@ Namespace Microsoft.FlightSimulator.SimConnect
 
         ' Under Mono the internal XplatUI.PostMessage puts a message in a window's queue, as the
         ' Win32 PostMessage that the real library calls does.
-        Private Shared ReadOnly _postMessage As MethodInfo = GetType(Control).Assembly.GetType("System.Windows.Forms.XplatUI").GetMethod("PostMessage", BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic)
+        Private Shared ReadOnly _postMessage As MethodInfo = GetType(Control).Assembly.GetType("System.Windows.Forms.XplatUI").GetMethods(BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic).First(Function(m) m.Name = "PostMessage" AndAlso m.GetParameters().Length = 4 AndAlso m.GetParameters()(0).ParameterType Is GetType(IntPtr) AndAlso m.GetParameters()(1).ParameterType.IsEnum)
 
         Private ReadOnly _window As IntPtr
         Private ReadOnly _message As Integer
@@ -175,7 +175,8 @@ Namespace Microsoft.FlightSimulator.SimConnect
 
         Private Sub SendData(request As DataRequest)
             Dim structType As Type = _structs(request.Define)
-            Dim value As Object = Activator.CreateInstance(structType)
+            ' Held as ValueType: an Object variable would hand each SetValue a copy of the struct.
+            Dim value As ValueType = DirectCast(Activator.CreateInstance(structType), ValueType)
             Dim fields As FieldInfo() = structType.GetFields(BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).OrderBy(Function(f) f.MetadataToken).ToArray()
             Dim datums As List(Of KeyValuePair(Of String, SIMCONNECT_DATATYPE)) = _datums(request.Define)
             Dim shown As New List(Of String)

@@ -131,15 +131,25 @@ Friend Module Helpers
     ''' Windows messages until the scenario has ended.
     ''' </summary>
     Friend Sub PlayScenario(form As Form1, ParamArray lines As String())
-        Dim scenario As String = Path.Combine(Home, "scenario.txt")
-        File.WriteAllLines(scenario, lines)
-        Environment.SetEnvironmentVariable("SIMCONNECT_SCENARIO", scenario)
-        Click(form.Button_Подключиться)
+        Dim sim As Object = Field(form, "fsx_simconnect")
+        If sim Is Nothing Then
+            Dim scenario As String = Path.Combine(Home, "scenario.txt")
+            File.WriteAllLines(scenario, lines)
+            Environment.SetEnvironmentVariable("SIMCONNECT_SCENARIO", scenario)
+            Click(form.Button_Подключиться)
+        Else
+            ' Already connected: the simulator goes on with these lines.
+            For Each line As String In lines
+                DirectCast(Field(sim, "_lines"), Queue(Of String)).Enqueue(line)
+            Next
+            sim.GetType().GetMethod("RunLines", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(sim, Nothing)
+        End If
         Dim deadline As Date = Date.Now.AddSeconds(60)
         While Date.Now < deadline AndAlso Not ScenarioEnded(form)
             Pump(20)
         End While
         Pump(200)
+        IO.File.WriteAllText("/tmp/out.txt", Output.ToString())
     End Sub
 
     Private Function ScenarioEnded(form As Form1) As Boolean
