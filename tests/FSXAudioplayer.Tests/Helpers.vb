@@ -149,7 +149,6 @@ Friend Module Helpers
             Pump(20)
         End While
         Pump(200)
-        IO.File.WriteAllText("/tmp/out.txt", Output.ToString())
     End Sub
 
     Private Function ScenarioEnded(form As Form1) As Boolean
@@ -224,7 +223,13 @@ Friend Module Helpers
         Return value
     End Function
 
-    Friend Sub WriteRecord(number As Integer, value As Object)
+    Friend Sub WriteRecord(number As Integer, value As Boolean)
+        FileOpen(1, SettingsFile(), OpenMode.Random, , , 154)
+        FilePut(1, value, number)
+        FileClose(1)
+    End Sub
+
+    Friend Sub WriteRecord(number As Integer, value As String)
         FileOpen(1, SettingsFile(), OpenMode.Random, , , 154)
         FilePut(1, value, number)
         FileClose(1)
