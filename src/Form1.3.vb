@@ -176,7 +176,7 @@ Partial Public Class Form1
         If System.IO.Directory.Exists(Environment.GetEnvironmentVariable("appdata") & "\FSXAudioplayer2") = True Then System.IO.Directory.Delete(Environment.GetEnvironmentVariable("appdata") & "\FSXAudioplayer2", True)
 
         Форма_загрузилась = True
-        Me.Show()
+        If Not CheckBox_запускать_свернутым.Checked Then Me.Show()
 
         If CheckBox_Autocheck_newver.Checked Then
             Try

@@ -208,9 +208,8 @@ Partial Public Class Form1
                 End If
             Next
             Запись_файл.Close()
-            ' The settings file is deleted and written again, and the first remaining folder
-            ' becomes the current one.
-            File.Delete(файл_настроек)
+            ' The settings file is written again, and the first remaining folder becomes the
+            ' current one.
             Dim Чтение_файл As New StreamReader(История_папок_snd)
             ComboBox_snd.Text = Путь_без_позиции(Чтение_файл.ReadLine())
             Чтение_файл.Close()
@@ -344,7 +343,7 @@ Partial Public Class Form1
     End Sub
     Private Sub MediaPlayer_ТемыFSX_PlayStateChange(ByVal sender As Object, ByVal e As AxWMPLib._WMPOCXEvents_PlayStateChangeEvent) Handles MediaPlayer_ТемыFSX.PlayStateChange
         TextBox_Название_песни.Text = "= " & MediaPlayer_ТемыFSX.currentMedia.name & " ="
-        If CheckBox_Информация_о_музыке.Checked Then fsx_simconnect.Text(SIMCONNECT_TEXT_TYPE.SCROLL_GREEN, 0, Event_id.EVENT_INFO, "Сейчас играет: " & MediaPlayer_ТемыFSX.currentMedia.name)
+        If CheckBox_Информация_о_музыке.Checked And fsx_simconnect IsNot Nothing Then fsx_simconnect.Text(SIMCONNECT_TEXT_TYPE.SCROLL_GREEN, 0, Event_id.EVENT_INFO, "Сейчас играет: " & MediaPlayer_ТемыFSX.currentMedia.name)
     End Sub
 #End Region
 #Region "Включение/выключение подпапок"

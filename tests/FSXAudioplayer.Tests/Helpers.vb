@@ -89,6 +89,7 @@ Friend Module Helpers
     Friend Function StartProgram() As Form1
         Output = New StringWriter
         Console.SetOut(Output)
+        Console.SetError(Output)
         Dim form As New Form1
         Pump(300)
         Return form

@@ -50,7 +50,7 @@ Public Class MusicJobTests
     End Sub
 
     <Fact>
-    Public Sub Job05_removing_a_folder_rewrites_the_history_and_clearing_deletes_it()
+    Public Sub Job05_removing_a_folder_rewrites_the_history_keeps_the_settings_and_clearing_deletes_it()
         Dim form As Form1 = StartNew()
         Dim first As String = MusicFolder("First", "a.mp3")
         Dim second As String = MusicFolder("Second", "b.mp3")
@@ -59,6 +59,14 @@ Public Class MusicJobTests
         Click(form.BtnMinus)
         Assert.Equal({first & ",0"}, File.ReadAllLines(HistoryFile()))
         Assert.Equal({first}, form.ComboBox_snd.Items.Cast(Of String)().ToArray())
+        CloseWindow(form)
+
+        form = StartProgram()
+        Assert.Equal("Ctrl+F2", TextRecord(4))
+        Assert.True(form.CheckBox_ctrl.Checked)
+        Assert.Equal("F2", form.ComboBox_hotkey.Text)
+        PlayScenario(form, "key Ctrl+F2")
+        Assert.Contains("SimConnect: menu 2: FSX проигрыватель", Output.ToString())
 
         Click(form.Button_Del_folder_history)
         Assert.False(File.Exists(HistoryFile()))
@@ -119,6 +127,7 @@ Public Class MusicJobTests
         Click(form.Theme3)
         Assert.Equal(WMPLib.WMPPlayState.wmppsStopped, form.MediaPlayer_ТемыFSX.playState)
         Assert.Equal(Color.Black, form.Theme3.ForeColor)
+        Assert.DoesNotContain("handler failed", Output.ToString())
         form.Dispose()
     End Sub
 End Class

@@ -31,18 +31,18 @@ Public Class ProgramJobTests
         Dim form As Form1 = StartNew()
         form.CheckBox_ctrl.Checked = False
         form.CheckBox_shift.Checked = True
-        form.ComboBox_hotkey.Text = "F5"
+        form.ComboBox_hotkey.SelectedItem = "Q"
         Dim messages As List(Of String) = Answering(Sub() Click(form.Button_hotkey_применить))
-        Assert.Contains("""Shift+F5""", Assert.Single(messages))
-        Assert.Equal("Shift+F5", TextRecord(4))
-        PlayScenario(form, "key Shift+F5")
+        Assert.Contains("""Shift+Q""", Assert.Single(messages))
+        Assert.Equal("Shift+Q", TextRecord(4))
+        PlayScenario(form, "key Shift+Q")
         Assert.Contains("SimConnect: menu 2: FSX проигрыватель", Output.ToString())
         form.Dispose()
 
         form = StartProgram()
         Assert.False(form.CheckBox_ctrl.Checked)
         Assert.True(form.CheckBox_shift.Checked)
-        Assert.Equal("F5", form.ComboBox_hotkey.Text)
+        Assert.Equal("Q", form.ComboBox_hotkey.Text)
         form.Dispose()
     End Sub
 
@@ -81,12 +81,24 @@ Public Class ProgramJobTests
         form.CheckBox_запускать_свернутым.Checked = True
         form.Dispose()
         form = StartProgram()
-        Assert.False(form.Visible)
-        GetType(NotifyIcon).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(form.NotifyIcon1, {EventArgs.Empty})
-        Pump(100)
-        Assert.True(form.Visible)
-        Assert.Equal(FormWindowState.Normal, form.WindowState)
-        form.Dispose()
+        ' Started as the program starts; once it runs, the tray icon is clicked and the window closed.
+        Dim hiddenAtStart, shownByTray As Boolean
+        Dim stateByTray As FormWindowState
+        Dim timer As New Timer With {.Interval = 500}
+        AddHandler timer.Tick, Sub()
+                                   timer.Stop()
+                                   hiddenAtStart = Not form.Visible
+                                   GetType(NotifyIcon).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(form.NotifyIcon1, {EventArgs.Empty})
+                                   shownByTray = form.Visible
+                                   stateByTray = form.WindowState
+                                   form.Close()
+                               End Sub
+        timer.Start()
+        Application.Run(form)
+        timer.Dispose()
+        Assert.True(hiddenAtStart)
+        Assert.True(shownByTray)
+        Assert.Equal(FormWindowState.Normal, stateByTray)
     End Sub
 
     <Fact>

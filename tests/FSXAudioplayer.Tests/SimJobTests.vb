@@ -90,6 +90,8 @@ Public Class SimJobTests
         PlayScenario(form)
         AddFolder(form, MusicFolder("Music", "song.mp3"))
         Assert.Contains("SimConnect: message: Сейчас играет: song", Output.ToString())
+        Click(form.Theme1)
+        Assert.Contains("SimConnect: message: Сейчас играет: FSX01", Output.ToString())
         form.Dispose()
     End Sub
 
