@@ -1,7 +1,9 @@
 ' Stand-in for Windows Media Player's ActiveX control (AxWMPLib.AxWindowsMediaPlayer). It has no
 ' sound device: nothing is heard, but it keeps the current list, item, mode, volume and play state
-' as the control does, raises PlayStateChange as the control does, and prints one line per change
-' of state so that a person running the program reads what plays.
+' as the control does, plays an item for the length its file gives, raises PlayStateChange as the
+' control does, and prints one line per change of state so that a person running the program reads
+' what plays.
+Imports System.Diagnostics
 Imports System.ComponentModel
 Imports System.Windows.Forms
 Imports WMPLib
@@ -33,6 +35,10 @@ Namespace AxWMPLib
         Private _position As Integer
         Private _state As WMPPlayState = WMPPlayState.wmppsUndefined
         Private Shared ReadOnly _random As New Random
+        ' The playing item ends when this timer ticks; a paused item keeps the milliseconds left.
+        Private WithEvents _endTimer As New Timer
+        Private ReadOnly _clock As New Stopwatch
+        Private _left As Integer
 
         Public Event PlayStateChange As _WMPOCXEvents_PlayStateChangeEventHandler
 
@@ -133,13 +139,24 @@ Namespace AxWMPLib
                 Return
             End If
             SetState(WMPPlayState.wmppsPlaying)
+            Dim length As Integer = If(_left > 0, _left, MediaLength.Milliseconds(media.sourceURL))
+            If length > 0 Then
+                _endTimer.Interval = length
+                _endTimer.Start()
+                _clock.Restart()
+            End If
         End Sub
 
         Friend Sub Pause()
-            If _state = WMPPlayState.wmppsPlaying Then SetState(WMPPlayState.wmppsPaused)
+            If _state <> WMPPlayState.wmppsPlaying Then Return
+            If _endTimer.Enabled Then _left = Math.Max(1, _endTimer.Interval - CInt(_clock.ElapsedMilliseconds))
+            _endTimer.Stop()
+            SetState(WMPPlayState.wmppsPaused)
         End Sub
 
         Friend Sub StopPlaying()
+            _endTimer.Stop()
+            _left = 0
             If _state = WMPPlayState.wmppsPlaying OrElse _state = WMPPlayState.wmppsPaused OrElse (_state = WMPPlayState.wmppsUndefined AndAlso currentMedia IsNot Nothing) Then
                 SetState(WMPPlayState.wmppsStopped)
             End If
@@ -156,8 +173,30 @@ Namespace AxWMPLib
             End If
             Dim wasPlaying As Boolean = _state = WMPPlayState.wmppsPlaying
             If wasPlaying Then SetState(WMPPlayState.wmppsTransitioning)
+            _endTimer.Stop()
+            _left = 0
             _position = target
             If wasPlaying Then Play()
+        End Sub
+
+        ' The item has played to its end: the next one of the order plays, and past the last the
+        ' list starts over while Loop is on; without Loop the player stops there.
+        Private Sub ItemEnded(sender As Object, e As EventArgs) Handles _endTimer.Tick
+            _endTimer.Stop()
+            _left = 0
+            SetState(WMPPlayState.wmppsMediaEnded)
+            If _position + 1 < _order.Count OrElse _settings.LoopMode Then
+                SetState(WMPPlayState.wmppsTransitioning)
+                _position = (_position + 1) Mod _order.Count
+                Play()
+            Else
+                SetState(WMPPlayState.wmppsStopped)
+            End If
+        End Sub
+
+        Protected Overrides Sub Dispose(disposing As Boolean)
+            If disposing Then _endTimer.Dispose()
+            MyBase.Dispose(disposing)
         End Sub
 
         Private Sub SetState(state As WMPPlayState)

@@ -200,6 +200,17 @@ Friend Module Helpers
         Return folder
     End Function
 
+    ''' <summary>A silent MP3 of about this many seconds: MPEG-2 layer III frames of 36 ms at 8 kbit/s.</summary>
+    Friend Sub SilentMp3(file As String, seconds As Double)
+        Dim frame(35) As Byte
+        frame(0) = &HFF : frame(1) = &HF3 : frame(2) = &H18 : frame(3) = &HC0
+        Using stream As FileStream = IO.File.Create(file)
+            For i As Integer = 1 To CInt(seconds * 1000 / 36)
+                stream.Write(frame, 0, frame.Length)
+            Next
+        End Using
+    End Sub
+
     Friend Function TextRecord(number As Integer) As String
         Dim value As String = Nothing
         FileOpen(1, SettingsFile(), OpenMode.Random, , , 154)

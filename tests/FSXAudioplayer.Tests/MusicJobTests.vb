@@ -96,12 +96,21 @@ Public Class MusicJobTests
 
     <Fact>
     Public Sub Job07_the_track_playing_is_shown_and_remembered_for_the_next_start()
-        Dim form As Form1 = StartNew()
-        Dim folder As String = MusicFolder("Music", "a.mp3", "b.mp3", "c.mp3")
-        AddFolder(form, folder)
-        form.MediaPlayer_Музыка.Ctlcontrols.next()
+        NewHome()
+        Dim folder As String = MusicFolder("Music")
+        For Each file In {"a", "b", "c"}
+            SilentMp3(Path.Combine(folder, file & ".mp3"), 1)
+        Next
+        File.WriteAllLines(HistoryFile(), {folder & ",0"})
+        Dim form As Form1 = StartProgram()
+        form.ComboBox_snd.SelectedIndex = 0
         Pump(100)
+        Dim first As String = form.MediaPlayer_Музыка.currentMedia.name
+        ' The first track ends after its second and the next one plays.
+        Pump(1200)
         Dim name As String = form.MediaPlayer_Музыка.currentMedia.name
+        Assert.NotEqual(first, name)
+        Assert.True(Playing(form.MediaPlayer_Музыка))
         Assert.Equal("= " & name & " =", form.TextBox_Название_песни.Text)
         Dim track As Integer = Array.IndexOf(form.ComboBox2.Items.Cast(Of String)().ToArray(), name & ".mp3")
         Assert.Equal(folder & "," & track, File.ReadAllLines(HistoryFile())(0))

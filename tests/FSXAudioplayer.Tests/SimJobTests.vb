@@ -156,8 +156,24 @@ Public Class SimJobTests
     <Fact>
     Public Sub Job19_bank_or_g_changes_at_speed_play_a_creak()
         Dim form As Form1 = StartNew()
-        PlayScenario(form, "set General Eng Combustion:1 = 1", "set ground velocity = 200", "set G FORCE = 1.0", "wait 1")
-        Assert.True(Playing(form.MediaPlayer_скрип))
+        ' The bank grows every second for twelve seconds, six data updates.
+        Dim lines As New List(Of String) From {"set General Eng Combustion:1 = 1", "set ground velocity = 200"}
+        For second As Integer = 1 To 12
+            lines.Add("set PLANE BANK DEGREES = " & (second * 0.05).ToString(Globalization.CultureInfo.InvariantCulture))
+            lines.Add("wait 1")
+        Next
+        PlayScenario(form, lines.ToArray())
+        ' Each creak plays to its end, so a later one can start; none within four updates of the last.
+        Dim updates As New List(Of Integer)
+        Dim count As Integer = 0
+        For Each line As String In Output.ToString().Split({vbLf, vbCr}, StringSplitOptions.RemoveEmptyEntries)
+            If line.StartsWith("SimConnect: data 1:") Then count += 1
+            If line.StartsWith("MediaPlayer_скрип Playing") AndAlso count > 0 Then updates.Add(count)
+        Next
+        Assert.True(updates.Count >= 2, String.Join(",", updates))
+        For i As Integer = 1 To updates.Count - 1
+            Assert.True(updates(i) - updates(i - 1) >= 4, String.Join(",", updates))
+        Next
         form.Dispose()
     End Sub
 
