@@ -40,7 +40,10 @@ Partial Public Class Form1
     ''' </summary>
     Private Function Запись_уже_есть(ByVal exe_xml As String) As Boolean
         If Not File.Exists(exe_xml) Then Return False
-        Return XDocument.Load(exe_xml).Root.<Launch.Addon>.Any(Function(Запись) String.Equals(Запись.<Path>.Value, Application.ExecutablePath, StringComparison.OrdinalIgnoreCase))
+        Return XDocument.Load(exe_xml).Root.<Launch.Addon>.Any(AddressOf Запись_этой_программы)
+    End Function
+    Private Function Запись_этой_программы(ByVal Запись As XElement) As Boolean
+        Return String.Equals(Запись.<Path>.Value, Application.ExecutablePath, StringComparison.OrdinalIgnoreCase)
     End Function
     Private Sub CheckBox_Старт_вместе_с_симом_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox_Старт_вместе_с_симом.CheckedChanged
         If Форма_загрузилась = True Then
@@ -65,7 +68,7 @@ Partial Public Class Form1
         Else
             Exit Sub
         End If
-        Документ.Root.<Launch.Addon>.Where(Function(Запись) String.Equals(Запись.<Path>.Value, Application.ExecutablePath, StringComparison.OrdinalIgnoreCase)).Remove()
+        Документ.Root.<Launch.Addon>.Where(AddressOf Запись_этой_программы).Remove()
         If Добавить Then
             Документ.Root.Add(<Launch.Addon>
                                   <Name>FSX Audioplayer</Name>
