@@ -89,9 +89,9 @@ Partial Public Class Form1
     End Sub
     Private Function URL_из_имени_файла(ByVal Имя_файла As String) As String
         Dim КВ As String = ""
-        For I = 0 To Число_аудиофайлов_в_папке
-            ' This is a substring match and the last match wins; no match returns an empty string.
-            If InStr(Файлы_плейлиста(I), Имя_файла) Then
+        For I = 0 To Число_аудиофайлов_в_папке - 1
+            ' The file's whole name must match; the last match wins and no match returns an empty string.
+            If FileIO.FileSystem.GetName(Файлы_плейлиста(I)) = Имя_файла Then
                 КВ = Файлы_плейлиста(I)
             End If
         Next

@@ -78,7 +78,8 @@ Public Class MusicJobTests
     <Fact>
     Public Sub Job06_a_picked_track_plays_looped_and_the_arrows_step_through_the_list()
         Dim form As Form1 = StartNew()
-        AddFolder(form, MusicFolder("Music", "a.mp3", "b.mp3", "c.mp3"))
+        ' Subfolders come first, so "a.mp3" is listed before "ba.mp3", whose name holds it.
+        AddFolder(form, MusicFolder("Music", "sub/a.mp3", "b.mp3", "ba.mp3"))
         Dim tracks As String() = form.ComboBox2.Items.Cast(Of String)().Select(Function(n) Path.GetFileNameWithoutExtension(n)).ToArray()
         form.ComboBox2.SelectedIndex = 0
         Pump(100)
