@@ -7,18 +7,18 @@ Partial Public Class Form1
     Private Sub fsx_simconnect_OnRecvEvent(ByVal sender As Microsoft.FlightSimulator.SimConnect.SimConnect, ByVal data As Microsoft.FlightSimulator.SimConnect.SIMCONNECT_RECV_EVENT)
         'Вкл/Выкл аудиоплеера
         Select Case data.uEventID
-            ' Events 8, 9 and 11 all pause or resume everything, but each reads dwData
-            ' differently. For 8, 0 pauses and 1 resumes, and other values are ignored. For 9, 0
-            ' pauses and any other value resumes. For 11 the sense is reversed: 1 pauses and 0
-            ' resumes.
-            Case 8
+            ' Sim, Sound and Pause all pause or resume everything, but each reads dwData
+            ' differently. For Sim, 0 pauses and 1 resumes, and other values are ignored. For
+            ' Sound, 0 pauses and any other value resumes. For Pause the sense is reversed: 1
+            ' pauses and 0 resumes.
+            Case Event_id.EVENT_SIM_STATE
                 Select Case data.dwData
                     Case 0
                         Все_звуки_на_паузу()
                     Case 1
                         Включение_всех_звуков()
                 End Select
-            Case 9
+            Case Event_id.EVENT_SOUND
                 Select Case data.dwData
                     Case 0
                         Все_звуки_на_паузу()
@@ -26,7 +26,7 @@ Partial Public Class Form1
                         Включение_всех_звуков()
                 End Select
 
-            Case 11
+            Case Event_id.EVENT_PAUSE
                 Select Case data.dwData
                     Case (0)
                         Включение_всех_звуков()
@@ -34,7 +34,7 @@ Partial Public Class Form1
                         Все_звуки_на_паузу()
                 End Select
                 'Изменение вида с борта самолета на вид снаружи
-            Case 10
+            Case Event_id.EVENT_VIEW
                 ' View codes 1 and 2 count as inside the aircraft. Every other value, including 0,
                 ' marks the view as outside, which lets airport sounds and birds play even when
                 ' the isolation box is checked.
@@ -48,8 +48,8 @@ Partial Public Class Form1
                 End Select
                 Обработка_события_смена_вида_в_кабине_снаружи()
             ' Включение и выключение меню аудиоплеера
-            Case 1
-                ' меню_на_экране changes only here, so successive event 1 calls alternate between
+            Case Event_id.EVENT_PRESS_HOTKEYS
+                ' меню_на_экране changes only here, so successive hotkey presses alternate between
                 ' showing the main menu and clearing the menus.
                 If Not (меню_на_экране) Then
                     меню_на_экране = True
@@ -58,14 +58,14 @@ Partial Public Class Form1
                     меню_на_экране = False
                     ' A single null character sent to a menu ID removes that menu. Closing
                     ' therefore clears the main menu and each submenu that may be open.
-                    fsx_simconnect.Text(SIMCONNECT_TEXT_TYPE.MENU, 0, Event_id.EVENT_MAIN_MENU, ChrW(0))
-                    fsx_simconnect.Text(SIMCONNECT_TEXT_TYPE.MENU, 0, Event_id.EVENT_MENU_FSXTHEMES, ChrW(0))
-                    fsx_simconnect.Text(SIMCONNECT_TEXT_TYPE.MENU, 0, Event_id.EVENT_MENU_ENV_SOUNDS, ChrW(0))
-                    fsx_simconnect.Text(SIMCONNECT_TEXT_TYPE.MENU, 0, Event_id.EVENT_MENU_VOLUME_MUSIC, ChrW(0))
-                    fsx_simconnect.Text(SIMCONNECT_TEXT_TYPE.MENU, 0, Event_id.EVENT_MENU_VOLUME_SOUNDS, ChrW(0))
+                    fsx_simconnect.Text(SIMCONNECT_TEXT_TYPE.MENU, 0, Event_id.EVENT_MAIN_MENU, vbNullChar)
+                    fsx_simconnect.Text(SIMCONNECT_TEXT_TYPE.MENU, 0, Event_id.EVENT_MENU_FSXTHEMES, vbNullChar)
+                    fsx_simconnect.Text(SIMCONNECT_TEXT_TYPE.MENU, 0, Event_id.EVENT_MENU_ENV_SOUNDS, vbNullChar)
+                    fsx_simconnect.Text(SIMCONNECT_TEXT_TYPE.MENU, 0, Event_id.EVENT_MENU_VOLUME_MUSIC, vbNullChar)
+                    fsx_simconnect.Text(SIMCONNECT_TEXT_TYPE.MENU, 0, Event_id.EVENT_MENU_VOLUME_SOUNDS, vbNullChar)
                 End If
             ' Выбор в меню 
-            Case 2
+            Case Event_id.EVENT_MAIN_MENU
                 Select Case data.dwData
                     Case 0
                         If MediaPlayer_Музыка.playState = WMPLib.WMPPlayState.wmppsPlaying Then
@@ -91,7 +91,7 @@ Partial Public Class Form1
 
                 End Select
             'Выбор в меню темы FSX
-            Case 3
+            Case Event_id.EVENT_MENU_FSXTHEMES
                 Select Case data.dwData
                     Case 0
                         ' Each theme item stops music first so the two never overlap, then loops
@@ -144,7 +144,7 @@ Partial Public Class Form1
                         fsx_simconnect.Text(SIMCONNECT_TEXT_TYPE.MENU, 0, Event_id.EVENT_MAIN_MENU, Главное_меню)
                 End Select
             'Выбор в меню звуки окружения
-            Case 4
+            Case Event_id.EVENT_MENU_ENV_SOUNDS
                 Select Case data.dwData
                     Case 0
                         ' The *_отключили flags are set only from this menu. They keep the
@@ -204,7 +204,7 @@ Partial Public Class Form1
                         fsx_simconnect.Text(SIMCONNECT_TEXT_TYPE.MENU, 0, Event_id.EVENT_MAIN_MENU, Главное_меню)
                 End Select
             'Выбор в меню громкость
-            Case 5
+            Case Event_id.EVENT_MENU_VOLUME_MUSIC
                 Select Case data.dwData
                     Case 0
                         ' Menu index n sets volume 20 + 10n; for example, index 3 gives 50.
@@ -248,7 +248,7 @@ Partial Public Class Form1
                         fsx_simconnect.Text(SIMCONNECT_TEXT_TYPE.SCROLL_GREEN, 0, Event_id.EVENT_INFO, "Громкость музыки установлена на 100%")
                 End Select
             'Выбор в меню громкость звуков
-            Case 6
+            Case Event_id.EVENT_MENU_VOLUME_SOUNDS
                 Select Case data.dwData
                     Case 0
                         ' The same 20 + 10n scale applies to the six ambient players.
@@ -325,8 +325,8 @@ Partial Public Class Form1
                         MediaPlayer_Пение_птиц.settings.volume = 100
                         fsx_simconnect.Text(SIMCONNECT_TEXT_TYPE.SCROLL_GREEN, 0, Event_id.EVENT_INFO, "Громкость звуков установлена на 100%")
                 End Select
-            Case 13
-                ' Event 13 restarts cabin sound only when the cabin box is checked, whatever the
+            Case Event_id.EVENT_BOARDING
+                ' Boarding restarts cabin sound only when the cabin box is checked, whatever the
                 ' door state.
                 If CheckBox_Шумы_в_салоне.Checked Then MediaPlayer_Салон.Ctlcontrols.play()
         End Select
@@ -351,7 +351,7 @@ Partial Public Class Form1
     Private Sub fsx_simconnect_OnRecvSimobjectData(ByVal sender As Microsoft.FlightSimulator.SimConnect.SimConnect, ByVal data As Microsoft.FlightSimulator.SimConnect.SIMCONNECT_RECV_SIMOBJECT_DATA)
         Dim s As String
         Select Case data.dwRequestID
-            Case 1
+            Case DataRequests.Request_aircraft_state
                 ' Every aircraft update replaces s1 and sends one weather request for the current
                 ' position. The weather handler reads the Engine and localtime stored here.
                 s1 = CType(data.dwData(0), Struct_dataaircraft)
@@ -430,7 +430,7 @@ Partial Public Class Form1
                 Перегрузка_замер = s1.G_force
                 Крен_замер = s1.Plane_bank
             Case Else
-                ' Only request 1 is expected here. Any other ID raises a modal box from inside
+                ' Only the aircraft state request is expected here. Any other ID raises a modal box from inside
                 ' message processing.
                 MsgBox("Unknown request ID: " & data.dwRequestID.ToString)
         End Select
@@ -439,7 +439,7 @@ Partial Public Class Form1
     'Обработка полученных данных о погоде от симулятора SimConnect
     Private Sub fsx_simconnect_OnRecvWeatherObservation(ByVal sender As Microsoft.FlightSimulator.SimConnect.SimConnect, ByVal data As Microsoft.FlightSimulator.SimConnect.SIMCONNECT_RECV_WEATHER_OBSERVATION)
         Select Case data.dwRequestID
-            Case 2
+            Case DataRequests.Request_weather
                 If (CheckBox_Автогроза.Checked) Then
                     If CBool(Гром(data.szMetar)) And Not Гром_отключили And Not Все_звуки_поставлены_на_паузу Then
                         If (MediaPlayer_Гром.playState <> WMPLib.WMPPlayState.wmppsPlaying) Then

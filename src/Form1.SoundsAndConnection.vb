@@ -261,7 +261,7 @@ Partial Public Class Form1
         If fsx_simconnect Is Nothing Then  ' Make sure we only try to connect once
             Try
                 ' Create the SimConnect object, informing it of the form that owns the SimConnect Message queue, and the user-defined message number
-                fsx_simconnect = New SimConnect(" VB Managed Data Request", Me.Handle, 1026, Nothing, 0)
+                fsx_simconnect = New SimConnect(" VB Managed Data Request", Me.Handle, WM_USER_SIMCONNECT, Nothing, 0)
                 ' Initialize the Request and Data definitions
                 initDataRequest()
                 ToolStripStatusLabel1.ForeColor = Color.Green

@@ -133,16 +133,16 @@ Partial Public Class Form1
             Case 2
                 ' Any two-part prefix other than "Ctrl" is treated as Shift.
                 If elem(0) = "Ctrl" Then
-                    CheckBox_ctrl.Checked = 1
-                    CheckBox_shift.Checked = 0
+                    CheckBox_ctrl.Checked = True
+                    CheckBox_shift.Checked = False
                 Else
-                    CheckBox_ctrl.Checked = 0
-                    CheckBox_shift.Checked = 1
+                    CheckBox_ctrl.Checked = False
+                    CheckBox_shift.Checked = True
                 End If
                 ComboBox_hotkey.Text = elem(1)
             Case 3
-                CheckBox_ctrl.Checked = 1
-                CheckBox_shift.Checked = 1
+                CheckBox_ctrl.Checked = True
+                CheckBox_shift.Checked = True
                 ComboBox_hotkey.Text = elem(2)
         End Select
 

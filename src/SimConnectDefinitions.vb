@@ -29,13 +29,13 @@ Public Enum data_define_id
     DEFINITION_DATAAIRCRAFT = 0
 End Enum
 
-' The dwRequestID cases of the data and weather handlers read these numbers.
+' The data and weather handlers tell their replies apart by these request IDs.
 Public Enum DataRequests
     Request_aircraft_state = 1
     Request_weather = 2
 End Enum
 
-' The uEventID cases of fsx_simconnect_OnRecvEvent read these numbers.
+' Client event IDs: the simulator reports hotkeys, menu picks and subscribed events under them.
 Public Enum Event_id
     EVENT_PRESS_HOTKEYS = 1
     EVENT_MAIN_MENU = 2
