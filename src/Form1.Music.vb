@@ -64,7 +64,6 @@ Partial Public Class Form1
     ''' yet in the file is not added.
     ''' </summary>
     Private Sub Запоминаем_позицию(ByVal Путь As String, ByVal Позиция As Integer, ByVal История_папок As String)
-        Dim Maкс_число_папок_в_истории As Integer = 10
         Dim Папки(60) As String
         Dim I As Integer
         Dim Счетчик As Integer = 1
@@ -98,21 +97,18 @@ Partial Public Class Form1
         Return КВ
     End Function
     Private Function Путь_без_позиции(ByVal Строка As String) As String
-        Dim КВ As String
-        Dim разделитель As String = CStr(",")
+        Dim разделитель As String = ","
         ' Everything before the first comma is taken as the path.
         Dim Буфер() As String = Строка.Split(разделитель)
-        КВ = Буфер(0)
-        Return КВ
+        Return Буфер(0)
     End Function
     Private Function Позиция_пути(ByVal Путь As String, ByVal История_папок As String) As Integer
         Dim КВ As Integer
-        Dim разделитель As String = CStr(",")
+        Dim разделитель As String = ","
         Dim Строка As String
         Dim Буфер() As String
         If File.Exists(История_папок) Then
             Dim Чтение_файл As New StreamReader(История_папок)
-            Dim I As Integer = 1
             While Чтение_файл.Peek <> -1
                 Строка = Чтение_файл.ReadLine()
                 ' The last matching line wins. The result is 0 when the file or the path is
@@ -121,7 +117,6 @@ Partial Public Class Form1
                     Буфер = Строка.Split(разделитель)
                     КВ = CInt(Буфер(1))
                 End If
-                I += 1
             End While
             Чтение_файл.Close()
         End If
@@ -138,8 +133,7 @@ Partial Public Class Form1
         Return КВ
     End Function
     Private Function Длина_выпадающего_списка(ByVal файл As String) As Integer
-        Dim Строка As String
-        Dim папки(60) As String
+        Dim Длины(60) As Integer
         Dim счетчик As Integer = 0
         ' The width never uses fewer than 30 characters. At 5.8 pixels per character, a
         ' 50-character path gives 290 and shorter paths give 174. Without a history file, 30 is
@@ -148,12 +142,12 @@ Partial Public Class Form1
         If File.Exists(файл) Then
             Dim Чтение_файл As New StreamReader(файл)
             While Чтение_файл.Peek <> -1
-                папки(счетчик) = CStr(Len(Путь_без_позиции(Чтение_файл.ReadLine())))
+                Длины(счетчик) = Len(Путь_без_позиции(Чтение_файл.ReadLine()))
                 счетчик += 1
             End While
             Чтение_файл.Close()
             For I = 0 To счетчик - 1
-                If CDbl(папки(I)) > КВ Then КВ = CInt(папки(I))
+                If Длины(I) > КВ Then КВ = Длины(I)
             Next
             КВ = CInt(КВ * 5.8)
         End If
@@ -184,8 +178,7 @@ Partial Public Class Form1
                 MsgBox("В выбранной папке нет аудиофайлов допустимого формата (*.mp3, *.wav, *.flac)." & vbNewLine & "Содержимое вложенных папок не рассматривается.", MsgBoxStyle.Information, "Внимание!")
                 Exit Sub
             End If
-            Dim Путь As String = FolderBrowserDialog_snd.SelectedPath
-            Добавление_папки_с_аудио(Путь)
+            Добавление_папки_с_аудио(FolderBrowserDialog_snd.SelectedPath)
         End If
     End Sub
     Private Sub Кнопка_Удалить_папку_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BtnMinus.Click

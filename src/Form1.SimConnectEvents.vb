@@ -349,7 +349,6 @@ Partial Public Class Form1
 
     'Обработка полученных данных симулятора SimConnect
     Private Sub fsx_simconnect_OnRecvSimobjectData(ByVal sender As Microsoft.FlightSimulator.SimConnect.SimConnect, ByVal data As Microsoft.FlightSimulator.SimConnect.SIMCONNECT_RECV_SIMOBJECT_DATA)
-        Dim s As String
         Select Case data.dwRequestID
             Case DataRequests.Request_aircraft_state
                 ' Every aircraft update replaces s1 and sends one weather request for the current
@@ -415,17 +414,9 @@ Partial Public Class Form1
                     Timer_выгрузка_пассажиров.Enabled = True
                 End If
 
-                'Отладочная информация о полученных переменных
-                s = "Значение переменных:" & vbCrLf & vbCrLf
-                s = s & vbCrLf
-                s = s & (CStr(Дельта_Перегрузка)) & " | " & "Дельта_Перегрузка" & vbCrLf
-                s = s & (CStr(Дельта_Крен)) & " | " & "Дельта_Крен" & vbCrLf
-                s = s & CStr(s1.Exitdoor) & " | " & "Exitdoor" & vbCrLf
-                s = s & CStr(s1.Engine) & " | " & "Engine" & vbCrLf
                 ' The current G and bank saved below become the baseline for the next update's
                 ' deltas. This must stay after the delta computation, or every delta would read
                 ' zero.
-                s = s & vbCrLf
                 ' сохраняем состояние в переменные
                 Перегрузка_замер = s1.G_force
                 Крен_замер = s1.Plane_bank
@@ -441,7 +432,7 @@ Partial Public Class Form1
         Select Case data.dwRequestID
             Case DataRequests.Request_weather
                 If (CheckBox_Автогроза.Checked) Then
-                    If CBool(Гром(data.szMetar)) And Not Гром_отключили And Not Все_звуки_поставлены_на_паузу Then
+                    If Гром(data.szMetar) And Not Гром_отключили And Not Все_звуки_поставлены_на_паузу Then
                         If (MediaPlayer_Гром.playState <> WMPLib.WMPPlayState.wmppsPlaying) Then
                             MediaPlayer_Гром.Ctlcontrols.play()
                         End If
@@ -453,7 +444,7 @@ Partial Public Class Form1
                 End If
 
                 'Включаем звуки пения птиц если погода не грозовая, настройка в меню отмечена и т.д.
-                If s1.Engine = 0 And Not Пение_птиц_отключили And (s1.localtime >= 18000 And s1.localtime <= 68400) And Not CBool(Гром(data.szMetar)) And Not Все_звуки_поставлены_на_паузу Then
+                If s1.Engine = 0 And Not Пение_птиц_отключили And (s1.localtime >= 18000 And s1.localtime <= 68400) And Not Гром(data.szMetar) And Not Все_звуки_поставлены_на_паузу Then
                     'Если вид не из салона включаем звуки аэропорта 
                     If вид_снаружи Then
                         If (CheckBox_Пение_птиц.Checked) Then
@@ -482,9 +473,7 @@ Partial Public Class Form1
     End Sub
 
     'Function для определения наличия грозы в метарме аэропорта
-    Private Function Гром(metar As String) As String
-        ' The Boolean result is returned as the String "True" or "False", which CBool at the
-        ' callers turns back into a Boolean.
+    Private Function Гром(metar As String) As Boolean
         Dim гроза As Boolean = False
         Dim i As Integer
         Dim obstr() As String

@@ -18,11 +18,9 @@ Partial Public Class Form1
             Удаление_несуществующих_путей_из_файла_истории(История_папок_snd)
             ComboBox_snd.DropDownWidth = Длина_выпадающего_списка(История_папок_snd)
             Dim reader As New System.IO.StreamReader(История_папок_snd)
-            Dim i As Integer = 1
             While reader.Peek() <> -1
                 Выбранная_папка = Путь_без_позиции(reader.ReadLine)
                 ComboBox_snd.Items.Add(Выбранная_папка)
-                i = i + 1
             End While
             reader.Close()
         End If
