@@ -6,7 +6,7 @@ Partial Public Class Form1
     Private Sub Список_аудио(ByVal список As String)
         Dim Подпапка As String
         Dim Папка As String
-        Dim файл As String
+        Dim Вложенная_подпапка As String
         ComboBox2.Items.Clear()
         Число_аудиофайлов_в_папке = 0
         If CheckBox_includefolder_snd.Checked Then
@@ -15,8 +15,8 @@ Partial Public Class Form1
             ' last.
             For Each Папка In Directory.GetDirectories(список)
                 For Each Подпапка In Directory.GetDirectories(Папка)
-                    For Each файл In Directory.GetDirectories(Подпапка)
-                        Аудио_в_папке(файл)
+                    For Each Вложенная_подпапка In Directory.GetDirectories(Подпапка)
+                        Аудио_в_папке(Вложенная_подпапка)
                     Next
                     Аудио_в_папке(Подпапка)
                 Next
@@ -286,7 +286,7 @@ Partial Public Class Form1
         ' The path is quoted so a start folder with spaces opens correctly.
         Shell("explorer.exe """ + Application.StartupPath + """", AppWinStyle.NormalFocus)
     End Sub
-    Private Sub Button1_Поблагодарить(ByVal sender As Object, ByVal e As EventArgs) Handles Button2.Click
+    Private Sub Button2_Поблагодарить(ByVal sender As Object, ByVal e As EventArgs) Handles Button2.Click
         System.Diagnostics.Process.Start("http://audioplayer.example/Donate")
     End Sub
     Private Sub LinkLabel2_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel2.LinkClicked

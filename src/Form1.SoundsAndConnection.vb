@@ -93,12 +93,12 @@ Partial Public Class Form1
 
         ' GetFiles throws if Радио_папка does not exist; an empty folder leaves an empty playlist.
         RadioList = MediaPlayer_Радиообмен.newPlaylist("RadioPlaylist", "")
-        Dim значение As String
-        For Each значение In IO.Directory.GetFiles(Радио_папка)
+        Dim файл As String
+        For Each файл In IO.Directory.GetFiles(Радио_папка)
             ' Only the exact spellings .mp3, .MP3, .wav and .WAV pass, so a file ending in .Mp3 is
             ' skipped.
-            If ((Path.GetExtension(значение) = ".mp3") Or (Path.GetExtension(значение) = ".MP3") Or (Path.GetExtension(значение) = ".wav") Or (Path.GetExtension(значение) = ".WAV")) = False Then Continue For
-            RadioList.appendItem(MediaPlayer_Радиообмен.newMedia(значение))
+            If ((Path.GetExtension(файл) = ".mp3") Or (Path.GetExtension(файл) = ".MP3") Or (Path.GetExtension(файл) = ".wav") Or (Path.GetExtension(файл) = ".WAV")) = False Then Continue For
+            RadioList.appendItem(MediaPlayer_Радиообмен.newMedia(файл))
         Next
         MediaPlayer_Радиообмен.currentPlaylist = RadioList
 
@@ -113,12 +113,12 @@ Partial Public Class Form1
     Private Sub Создание_плейлиста_терминала_из_папки()
 
         TerminalList = MediaPlayer_Радиообмен.newPlaylist("TerminalPlaylist", "")
-        Dim значение As String
-        For Each значение In IO.Directory.GetFiles(Вокзал_папка)
+        Dim файл As String
+        For Each файл In IO.Directory.GetFiles(Вокзал_папка)
             ' Same exact-case extension rule as the radio list; GetFiles throws if Вокзал_папка
             ' does not exist.
-            If ((Path.GetExtension(значение) = ".mp3") Or (Path.GetExtension(значение) = ".MP3") Or (Path.GetExtension(значение) = ".wav") Or (Path.GetExtension(значение) = ".WAV")) = False Then Continue For
-            TerminalList.appendItem(MediaPlayer_Терминал.newMedia(значение))
+            If ((Path.GetExtension(файл) = ".mp3") Or (Path.GetExtension(файл) = ".MP3") Or (Path.GetExtension(файл) = ".wav") Or (Path.GetExtension(файл) = ".WAV")) = False Then Continue For
+            TerminalList.appendItem(MediaPlayer_Терминал.newMedia(файл))
         Next
         MediaPlayer_Терминал.currentPlaylist = TerminalList
 

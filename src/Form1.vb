@@ -10,7 +10,7 @@ Imports WMPLib
 <Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public Class Form1
    Inherits System.Windows.Forms.Form
-#Region "oбъявление переменных"
+#Region "объявление переменных"
    ''' <summary>
    ''' Container that Dispose releases. Components placed in it are disposed together with the form.
    ''' </summary>
