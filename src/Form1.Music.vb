@@ -89,7 +89,8 @@ Partial Public Class Form1
     Private Function URL_из_имени_файла(ByVal Имя_файла As String) As String
         Dim КВ As String = ""
         For I = 0 To Число_аудиофайлов_в_папке - 1
-            ' The file's whole name must match; the last match wins and no match returns an empty string.
+            ' The file's whole name must match; the last match wins and no match returns an empty
+            ' string.
             If FileIO.FileSystem.GetName(Файлы_плейлиста(I)) = Имя_файла Then
                 КВ = Файлы_плейлиста(I)
             End If

@@ -421,8 +421,8 @@ Partial Public Class Form1
                 Перегрузка_замер = s1.G_force
                 Крен_замер = s1.Plane_bank
             Case Else
-                ' Only the aircraft state request is expected here. Any other ID raises a modal box from inside
-                ' message processing.
+                ' Only the aircraft state request is expected here. Any other ID raises a modal box
+                ' from inside message processing.
                 MsgBox("Unknown request ID: " & data.dwRequestID.ToString)
         End Select
     End Sub
